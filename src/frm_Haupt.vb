@@ -7,7 +7,7 @@ Public Class frm_Haupt
 
     Private Sub but_PCDMIS_Path_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles but_PCDMIS_Path.Click
         Dim PCDMIS_Path As String = ""
-        Ordnerauswahl.ShowDialog()
+        If Ordnerauswahl.ShowDialog() <> DialogResult.OK Then Exit Sub
         PCDMIS_Path = Ordnerauswahl.SelectedPath
 
         ' NachPDFDurchsuchen appends the search pattern straight to this path.

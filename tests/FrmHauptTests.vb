@@ -73,6 +73,8 @@ Public Class FrmHauptTests
     Public Sub PickingFolderShowsItAndEnablesErstellen()
         Using form As New frm_Haupt()
             form.Show()
+            ClickWithDialog(form.but_PCDMIS_Path, Sub(dialog) dialog.CancelButton.PerformClick())
+            Assert.Equal("", form.lbl_PCDMIS_Path.Text)
             ChooseFolder(form, Ordner)
             Assert.Equal(Ordner & "\", form.lbl_PCDMIS_Path.Text)
             Assert.True(form.But_Erstellen.Enabled)
