@@ -10,7 +10,7 @@ Public Class frm_Haupt
         If Ordnerauswahl.ShowDialog() <> DialogResult.OK Then Exit Sub
         PCDMIS_Path = Ordnerauswahl.SelectedPath
 
-        ' NachPDFDurchsuchen appends the search pattern straight to this path.
+        ' NachDateienDurchsuchen appends the search pattern straight to this path.
         If Microsoft.VisualBasic.Right(PCDMIS_Path, 1) <> "\" Then
             PCDMIS_Path = PCDMIS_Path + "\"
         End If
@@ -111,14 +111,14 @@ Public Class frm_Haupt
     End Sub
 
     Private Sub OCX_Dateien_Auflisten()
-        NachPDFDurchsuchen("c:\windows\", "*.ocx", OCXInputPath)
+        NachDateienDurchsuchen("c:\windows\", "*.ocx", OCXInputPath)
     End Sub
 
     ''' <summary>
-    ''' Fills ListeOCX with the bare names of files in curPDFDatei that match strKuerzel.
-    ''' curPDFDatei must end with "\" because the two are joined directly.
+    ''' Fills ListeOCX with the bare names of files in strOrdner that match strKuerzel.
+    ''' strOrdner must end with "\" because the two are joined directly.
     ''' </summary>
-    Public Sub NachPDFDurchsuchen(ByVal strPfad, ByVal strKuerzel, ByVal curPDFDatei)
+    Public Sub NachDateienDurchsuchen(ByVal strPfad, ByVal strKuerzel, ByVal strOrdner)
 
         Dim strName As String
         Dim intIndex As Integer
@@ -128,7 +128,7 @@ Public Class frm_Haupt
         ' previous list.
         Erase ListeOCX
         'Alle Dateien ins Array eintragen
-        strName = Dir(curPDFDatei & strKuerzel)
+        strName = Dir(strOrdner & strKuerzel)
         Do While Len(strName) <> 0
             intIndex = intIndex + 1
             ReDim Preserve ListeOCX(intIndex)
