@@ -97,7 +97,7 @@ Public Class frm_Haupt
                 ' The names carry no folder, so they resolve against the directory set by chdir.
                 ' The quotes keep names with spaces intact.
                 PrintLine(1, "regsvr32 -s " & """" & ListeOCX(Zaeler) & """")
-                PrintLine(1, "echo " & ListeOCX(Zaeler) & " was registered..." & "")
+                PrintLine(1, "echo " & ListeOCX(Zaeler) & " was registered...")
             Next
         End If
 
